@@ -2,7 +2,7 @@ Option Compare Text
 
 Imports Foxtable
 
-Public Module UserCode
+Partial Public Module UserCode
 
     ''' <summary>
     ''' Each table name must equal its form's name, and a main table not listed opens no form.

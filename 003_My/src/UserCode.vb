@@ -1,6 +1,6 @@
 Option Compare Text
 
-Public Module UserCode
+Partial Public Module UserCode
     Public Sub AKairDKnpPBChw18G(ByVal e As Foxtable.FormEventArgs) '窗体加载时
         Dim dt As Foxtable.Table
         dt = Tables("人性管理")
