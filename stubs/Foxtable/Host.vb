@@ -58,7 +58,7 @@ Public Class DataTable
         End Get
     End Property
 
-    Public Sub Save()
+    Public Overridable Sub Save()
         IO.Directory.CreateDirectory(DataPath)
         Data.WriteXml(File)
     End Sub
@@ -91,6 +91,13 @@ Public Class Table
             View.Filter = value
         End Set
     End Property
+
+    ''' <summary>Saves the rows with the edit in the grid, if any.</summary>
+    Public Overrides Sub Save()
+        Grid.EndEdit()
+        View.EndEdit()
+        MyBase.Save()
+    End Sub
 
     Public ReadOnly Property Current As Row
         Get
