@@ -23,23 +23,23 @@ Partial Public Module UserCode
 
     Public Sub ARmmJuTqvLsjftn38(ByVal e As Foxtable.ControlEventArgs)
         Dim dt As Foxtable.Table
+        Dim text3 As String
         Dim text1 As String
-        Dim text2 As String
-        text1 = e.Form.Controls("TextBox3").Text
-        text2 = e.Form.Controls("TextBox1").Text
+        text3 = e.Form.Controls("TextBox3").Text
+        text1 = e.Form.Controls("TextBox1").Text
 
         dt = Tables("人性管理")
         ' A keyword in TextBox3 takes priority; the TextBox1 subject text is searched only when
         ' TextBox3 is empty.
-        If text1 = "" Then
+        If text3 = "" Then
             ' Doubling single quotes keeps the text inside the quoted Like literal; the % signs
             ' match it anywhere.
-            text2 = "'%" & Replace(text2, "'", "''") & "%'"
-            dt.Filter = "科目 Like " & text2
-        Else
             text1 = "'%" & Replace(text1, "'", "''") & "%'"
+            dt.Filter = "科目 Like " & text1
+        Else
+            text3 = "'%" & Replace(text3, "'", "''") & "%'"
 
-            dt.Filter = "标题 Like " & text1 & "  or  小标题 Like " & text1 & "  Or  描述 Like " & text1
+            dt.Filter = "标题 Like " & text3 & "  or  小标题 Like " & text3 & "  Or  描述 Like " & text3
         End If
 
     End Sub
