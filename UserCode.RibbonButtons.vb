@@ -80,7 +80,7 @@ Public Module UserCode
     End Sub
 
     Public Sub AHzAyIPGLBFRz7LyG(ByVal e As Foxtable.RibbonButtonEventArgs)
-        Dim Dtb As Foxtable.DataTable
+        Dim dtb As Foxtable.DataTable
         '遍历所有数据表
         For Each dtb In OO_00oOO.DataTables
             dtb.Save()
