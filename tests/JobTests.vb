@@ -125,7 +125,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub OpeningThePeopleFormMergesItsTable()
+    Public Sub OpeningTheHumanNatureFormMergesItsTable()
         Forms("人性管理").Open()
         Dim t = Tables("人性管理")
         Assert.Equal(1, t.MergeMode)
@@ -133,7 +133,7 @@ Public Class JobTests
         Assert.True(t.AllowMerge)
     End Sub
 
-    Private Function People() As Table
+    Private Function HumanNature() As Table
         Return Fill("人性管理", "心理|情绪|恐惧|面对|克服", "心理|动机|目标|设定|坚持", "社会|情绪|从众|群体|影响", "O'Neil||||")
     End Function
 
@@ -143,7 +143,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub SubjectBoxFiltersBySubjectAndShowsAllWhenEmpty()
-        Dim t = People()
+        Dim t = HumanNature()
         Type("TextBox1", "心")
         Assert.Equal(2, t.View.Count)
         Type("TextBox1", "")
@@ -152,7 +152,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub BranchBoxFiltersBySubjectAndBranchButNotWithoutSubject()
-        Dim t = People()
+        Dim t = HumanNature()
         Type("TextBox1", "心")
         Type("TextBox2", "情")
         Assert.Equal({"心理|情绪|恐惧|面对|克服"}, Shown(t))
@@ -163,7 +163,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub KeywordBoxSearchesTitlesAndFallsBackToSubject()
-        Dim t = People()
+        Dim t = HumanNature()
         Type("TextBox1", "社")
         Type("TextBox3", "坚")
         Assert.Equal({"心理|动机|目标|设定|坚持"}, Shown(t))
@@ -175,7 +175,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub TextWithAQuoteStillFilters()
-        Dim t = People()
+        Dim t = HumanNature()
         Type("TextBox1", "O'Neil")
         Assert.Equal({"O'Neil||||"}, Shown(t))
     End Sub
